@@ -57,7 +57,7 @@ Module Module1
         ' Index i in each monster array describes the monster met in the part whose marker is
         ' saveCode(i).
         currentMonsterName = {"Ryouta", "Moyra", "Guo", "Jotham", "Heron", "Callisto", "Szandor", "Defensor", "Hicksower", "BOSS: Oluwakanyinsola"}
-        currentMonsterHealth = {100, 120, 125, 100, 150, 200, 175, 200, 170, 5}
+        currentMonsterHealth = {100, 120, 125, 100, 150, 200, 175, 200, 170, 500}
         currentMonsterDexterity = {1, 1, 2, 0, 3, 4, 5, 0, -2, 5} 'dexterity lowers the rate you are hit
         currentMonsterDamage = {12, 15, 20, 10, 15, 20, 10, 15, 10, 25}
         currentMonsterStandardDodgeRate = {40, 45, 35, 50, 20, 30, 35, 40, 20, 65} 'standard rate 'Lvl 1-10 Basically
@@ -180,7 +180,6 @@ Module Module1
                 Console.WriteLine("You have entered something Invalid, try again")
                 Threading.Thread.Sleep(1000)
                 Console.Clear()
-                StatSetUp()
             End Try
         End While
         ' The save is eight lines in fixed order: marker, AGI, STR, DEX, HEA, STE, Health,
@@ -214,6 +213,7 @@ Module Module1
         Dim test As Boolean = False
         Dim saveCodeCounter As Integer = 0
         objReader = My.Computer.FileSystem.OpenTextFileReader(objectFile)
+        objReader.Close()
         While errorHandle = False Or 0
             Try
                 Do Until saveCode(saveCodeCounter) = System.IO.File.ReadAllLines(objectFile)(0)
@@ -257,8 +257,6 @@ Module Module1
                 If Health = 0 Or Nothing Or Nothing Then
                     Health = (100 + (healthStat * 2))
                     Console.WriteLine("Actual Health: " & Health)
-                    ' The reader opened at the top of Loading still holds the file and is closed
-                    ' before the rewrite below.
                     objReader.Close()
                     System.IO.File.WriteAllText(objectFile, "")
                     objWriter = My.Computer.FileSystem.OpenTextFileWriter(objectFile, True)
@@ -591,6 +589,7 @@ Module Module1
                     DiedRQ()
                 Else
                     Console.WriteLine("Sorry, that entry is invalid, please try again")
+                    t = False
                     Threading.Thread.Sleep(2000)
                 End If
             Catch
@@ -648,6 +647,9 @@ Module Module1
                     FightScene()
                 Else
                     Console.WriteLine("Sorry, that entry is invalid, please try again")
+                    t = False
+                    ' This number was not a choice, so n goes back to this part's monster.
+                    n = n - 1
                     Threading.Thread.Sleep(2000)
                 End If
             Catch
@@ -732,6 +734,7 @@ Module Module1
                     End If
                 Else
                     Console.WriteLine("Sorry, that entry is invalid, please try again")
+                    t = False
                     Threading.Thread.Sleep(2000)
                 End If
             Catch
@@ -1146,6 +1149,7 @@ Module Module1
                     End If
                 Else
                     Console.WriteLine("Sorry, that entry is invalid, please try again")
+                    t = False
                     Threading.Thread.Sleep(2000)
                 End If
             Catch
@@ -1192,18 +1196,19 @@ Module Module1
                     Console.Clear()
                     FightScene()
                 ElseIf choice = 2 Then
-                    If Gen.Next(1, 100) >= 1 And Gen.Next(1, 100) <= 20 Then
+                    Dim screamRoll As Integer = Gen.Next(1, 100)
+                    If screamRoll >= 1 And screamRoll <= 20 Then
                         Console.WriteLine("Someone heared you scream, but they ran away as they thought they may become endangered")
                         Console.WriteLine("The Boss squishes you")
                         Threading.Thread.Sleep(5000)
                         Console.Clear()
                         DiedRQ()
-                    ElseIf Gen.Next(1, 100) >= 21 And Gen.Next(1, 100) <= 80 Then
+                    ElseIf screamRoll >= 21 And screamRoll <= 80 Then
                         Console.WriteLine("No one hears you scream and you get eaten alive")
                         Threading.Thread.Sleep(3000)
                         Console.Clear()
                         DiedRQ()
-                    ElseIf Gen.Next(1, 100) >= 81 And Gen.Next(1, 100) <= 100 Then
+                    ElseIf screamRoll >= 81 And screamRoll <= 100 Then
                         Console.WriteLine("Someone hears you and comes in to fight the Boss and allows you to escape but at the cost of his life")
                         Threading.Thread.Sleep(3000)
                         Console.Clear()
@@ -1211,6 +1216,7 @@ Module Module1
                     End If
                 Else
                     Console.WriteLine("Sorry, that entry is invalid, please try again")
+                    t = False
                     Threading.Thread.Sleep(2000)
                 End If
             Catch
@@ -1248,7 +1254,7 @@ Module Module1
         Console.Clear()
         If currentSaveLocation = saveCode(10) Then
         Else
-            currentSaveLocation = saveCode(n + 1)
+            currentSaveLocation = saveCode(n)
         End If
         Console.WriteLine("Well done on completing Dungeon Crawler V2.0")
         Console.WriteLine("As the creator, I must say, good job on getting this far, it may have been tough, but you made it")
@@ -1281,6 +1287,7 @@ Module Module1
                 Console.WriteLine("Sorry, that entry is invalid, please try again")
                 Threading.Thread.Sleep(2000)
                 Console.Clear()
+                Continue While
             End Try
             If choice = 1 Then
                 ' Main rebuilds every field and reopens the file from scratch.
@@ -1315,7 +1322,9 @@ Module Module1
             Console.WriteLine("Invalid Input")
             Threading.Thread.Sleep(1000)
             Console.Clear()
-            DiedRQ()
+            ' The call below lowers n again, so this undoes its own step first.
+            n = n + 1
+            Return DiedRQ()
         End Try
         If choice = 1 Then
             Console.Clear()
