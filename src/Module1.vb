@@ -53,6 +53,10 @@ Module Module1
         Console.Clear()
         Console.Title = "Dungeon Crawler I - V2.1"
         n = -1 'used to be 0, should be -1 now
+        ' A restart from the ending comes back here, and a new game then needs the full pool and
+        ' the first marker.
+        statPoints = 20
+        currentSaveLocation = Nothing
         firstTimeSeen = 0
         ' Index i in each monster array describes the monster met in the part whose marker is
         ' saveCode(i).
@@ -85,10 +89,9 @@ Module Module1
         t = False
         If Not (System.IO.Directory.Exists(System.IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.MyDocuments, "_ProjectFiles"))) Then
             System.IO.Directory.CreateDirectory(System.IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.MyDocuments, "_ProjectFiles"))
-            If Not (System.IO.Directory.Exists(System.IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.MyDocuments, "_ProjectFiles\GameLoadingFile.txt"))) Then
-                System.IO.File.Create(System.IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.MyDocuments, "_ProjectFiles\GameLoadingFile.txt")).Close()
-            End If
-
+        End If
+        If Not (System.IO.File.Exists(System.IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.MyDocuments, "_ProjectFiles\GameLoadingFile.txt"))) Then
+            System.IO.File.Create(System.IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.MyDocuments, "_ProjectFiles\GameLoadingFile.txt")).Close()
         End If
         objectFile = System.IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.MyDocuments, "_ProjectFiles\GameLoadingFile.txt")
         ' Opening and closing both leaves objReader and objWriter assigned. FileSaving and EndGame
@@ -124,7 +127,13 @@ Module Module1
                 Console.WriteLine("Are you sure? - Starting a New Game will cause you to lose your last saved Data")
                 Console.WriteLine("1. Yes")
                 Console.WriteLine("2. No")
-                choice = Console.ReadLine()
+                ' A word leaves choice at 2, so the Else below shows the menu again.
+                Try
+                    choice = Console.ReadLine()
+                Catch
+                    Console.WriteLine("Invalid Input")
+                    Threading.Thread.Sleep(1000)
+                End Try
                 Console.Clear()
                 If choice = 1 Then
                     ' loader = 1 makes FileSaving wipe the save and run StatSetUp instead of
@@ -371,8 +380,8 @@ Module Module1
         t = False
         ' Rolls are 1 to 99, so 30 of 99 rolls regenerate.
         If Gen.Next(1, 100) >= 70 Then
-            ' No message when Health is already at 100 + healthStat, but it is still set below.
-            If Health = (100 + healthStat) Then
+            ' No message when Health is already at 100 + (healthStat * 2), but it is still set below.
+            If Health = (100 + (healthStat * 2)) Then
             Else
                 ' firstTimeSeen switches the long message to the short one after the first
                 ' regeneration in a run. It is not saved.
@@ -388,8 +397,8 @@ Module Module1
                     Threading.Thread.Sleep(3000)
                 End If
             End If
-            ' Regeneration sets Health to 100 plus one per HEA point, so healthStat 5 gives 105.
-            Health = (100 + healthStat)
+            ' Regeneration sets Health to 100 plus two per HEA point, so healthStat 5 gives 110.
+            Health = (100 + (healthStat * 2))
         End If
         ' 20 of 99 rolls find a weapon.
         If Gen.Next(1, 100) >= 80 Then
@@ -618,7 +627,7 @@ Module Module1
                 ' move it.
                 n = n + 1
                 If choice = 1 Then
-                    If Gen.Next(1, 100) < (stealthStat * 5) Then
+                    If Gen.Next(1, 100) < (strengthStat * 5) Then
                         Console.WriteLine("You managed to sneak past the monster undetected")
                         currentSaveLocation = saveCode(n + 1)
                         Threading.Thread.Sleep(3000)
@@ -1367,6 +1376,11 @@ Module Module1
             Console.WriteLine("Quitting...")
             Threading.Thread.Sleep(1000)
             End
+        Else
+            Console.WriteLine("Invalid Input")
+            Threading.Thread.Sleep(1000)
+            n = n + 1
+            Return DiedRQ()
         End If
         Return True
     End Function

@@ -9,13 +9,13 @@ Public Class GameRun
     Public ReadOnly Save As String()
     Public ReadOnly Exited As Boolean
 
-    ''' <summary>save is written as the save file before the start; Nothing leaves the first start's empty one.</summary>
+    ''' <summary>save is written as the save file before the start; an empty one makes only its folder, and Nothing leaves both to the game.</summary>
     Public Sub New(save As String(), ParamArray typed As String())
         Dim home = Directory.CreateTempSubdirectory("dungeon").FullName
         Dim saveFile = Path.Combine(home, "_ProjectFiles", "GameLoadingFile.txt")
         If save IsNot Nothing Then
             Directory.CreateDirectory(Path.GetDirectoryName(saveFile))
-            File.WriteAllLines(saveFile, save)
+            If save.Length > 0 Then File.WriteAllLines(saveFile, save)
         End If
         Dim config = Path.GetFileName(Path.GetDirectoryName(AppContext.BaseDirectory.TrimEnd("/"c)))
         Dim exe = Path.GetFullPath(Path.Combine(AppContext.BaseDirectory, "..", "..", "..", "..", "src", "bin", config, "net48", "DungeonCrawlerV2.exe"))

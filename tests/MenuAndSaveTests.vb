@@ -2,10 +2,10 @@
 Public Class MenuAndSaveTests
     <Fact>
     Public Sub AWordAtTheMenuIsRefusedAndTheMenuShowsAgain()
-        Dim run As New GameRun(Nothing, "x", "3")
+        Dim run As New GameRun(Nothing, "x", "2", "x", "3")
         Assert.True(run.Exited)
-        Assert.Equal(1, run.LinesEqual("Invalid Input"))
-        Assert.Equal(2, run.LinesEqual("1. Load"))
+        Assert.Equal(2, run.LinesEqual("Invalid Input"))
+        Assert.Equal(3, run.LinesEqual("1. Load"))
     End Sub
 
     ' The word typed first must be refused in the same loop, so the HEA bonus is added once.
@@ -31,10 +31,11 @@ Public Class MenuAndSaveTests
         Assert.Contains("Quitting...", run.Output)
     End Sub
 
-    ' Loading twice at an empty save must leave no handle open that stops the new game's write.
+    ' The game makes the missing file in the folder that is there. Loading twice at an empty save
+    ' must leave no handle open that stops the new game's write.
     <Fact>
     Public Sub LoadWithNoSaveShowsTheMenuAgain()
-        Dim run As New GameRun(Nothing, {"1", "1", "2", "1"}.Concat(Enumerable.Repeat("1", 20)).Concat({"4", "2"}).ToArray())
+        Dim run As New GameRun({}, {"1", "1", "2", "1"}.Concat(Enumerable.Repeat("1", 20)).Concat({"4", "2"}).ToArray())
         Assert.True(run.Exited)
         Assert.Equal(2, run.LinesEqual("NO SAVE DATA"))
         Assert.Equal(3, run.LinesEqual("1. Load"))

@@ -21,12 +21,12 @@ Public Class PartTests
     End Sub
 
     ' Moyra hits twice after each attack, so Health 10 dies in one round. The word typed at the
-    ' death prompt must not change the monster met after the restart.
+    ' death prompt, or a number that is no choice, must not change the monster met after the restart.
     <Fact>
     Public Sub DeathRestartsThePartFromTheSave()
-        Dim run As New GameRun({"MainPartTwo.AcDefsF", "20", "0", "0", "0", "0", "10", "1"}, "1", "4", "1", "x", "1", "4", "1", "2")
+        Dim run As New GameRun({"MainPartTwo.AcDefsF", "20", "0", "0", "0", "0", "10", "1"}, "1", "4", "1", "x", "3", "1", "4", "1", "2")
         Assert.True(run.Exited)
-        Assert.Equal(1, run.LinesEqual("Invalid Input"))
+        Assert.Equal(2, run.LinesEqual("Invalid Input"))
         Assert.Equal(2, run.LinesEqual("You are fighting: Moyra - Moyra deals 15 attack damage"))
         Assert.Equal(2, run.LinesEqual("Health: 10"))
         Assert.Equal(2, run.LinesEqual("Monster Health: 120"))
