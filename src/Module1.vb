@@ -52,7 +52,7 @@ Module Module1
         'Random Bits - Needed to be up top so that it loads with the right stats and previous data
         Console.Clear()
         Console.Title = "Dungeon Crawler I - V2.1"
-        n = -1 'used to be 0, should be -1 now
+        n = -1
         ' A restart from the ending comes back here, and a new game then needs the full pool and
         ' the first marker.
         statPoints = 20
@@ -223,7 +223,7 @@ Module Module1
         Dim saveCodeCounter As Integer = 0
         objReader = My.Computer.FileSystem.OpenTextFileReader(objectFile)
         objReader.Close()
-        While errorHandle = False Or 0
+        While errorHandle = False
             Try
                 Do Until saveCode(saveCodeCounter) = System.IO.File.ReadAllLines(objectFile)(0)
                     saveCodeCounter = saveCodeCounter + 1
@@ -236,9 +236,8 @@ Module Module1
                 StartUp()
             End Try
         End While
-        ' Shows the marker index counted from 1. The second plus is a unary plus, so index 3
-        ' prints "Save Point: 4".
-        Console.WriteLine("Save Point: " & saveCodeCounter + +1)
+        ' Shows the marker index counted from 1, so index 3 prints "Save Point: 4".
+        Console.WriteLine("Save Point: " & saveCodeCounter + 1)
         currentSaveLocation = saveCode(saveCodeCounter)
         ' Each part adds one to n on entry, so n is set one below the saved marker's index.
         ' Loading marker 3 gives n = 2, and MainPartFour raises it to 3, the monster for that
@@ -263,7 +262,7 @@ Module Module1
                 Health = System.IO.File.ReadAllLines(objectFile)(6)
                 test = True
             Catch
-                If Health = 0 Or Nothing Or Nothing Then
+                If Health = 0 Then
                     Health = (100 + (healthStat * 2))
                     Console.WriteLine("Actual Health: " & Health)
                     objReader.Close()
@@ -418,7 +417,7 @@ Module Module1
     End Function
     Function FightScene()
         t = False
-        If currentDamage = 0 Or Nothing Or Nothing Then
+        If currentDamage = 0 Then
             currentDamage = (strengthStat * 2) + 15
             FileSaving()
         End If
@@ -445,12 +444,12 @@ Module Module1
                         currentMonsterHealth(n) = currentMonsterHealth(n) - currentDamage
                         ' Each check draws its own roll. A second hit also needs DEX at least 3
                         ' above the monster's dexterity; DEX 4 against 1 qualifies.
-                        If Gen.Next(1, 100) > (currentMonsterStandardDodgeRate(n) - (agilityStat * 2)) And dexterityStat - (currentMonsterDexterity(n)) >= 3 Then
+                        If Gen.Next(1, 100) > (currentMonsterStandardDodgeRate(n) - (agilityStat * 2)) And dexterityStat - currentMonsterDexterity(n) >= 3 Then
                             Console.WriteLine("You see an opening, you are able to attack again!")
                             Console.WriteLine("You deal " & currentDamage & " damage")
                             currentMonsterHealth(n) = currentMonsterHealth(n) - currentDamage
 
-                        ElseIf Gen.Next(1, 100) > (currentMonsterStandardDodgeRate(n) - (agilityStat * 2)) And dexterityStat - (currentMonsterDexterity(n)) <= (-1) Then
+                        ElseIf Gen.Next(1, 100) > (currentMonsterStandardDodgeRate(n) - (agilityStat * 2)) And dexterityStat - currentMonsterDexterity(n) <= -1 Then
                             Console.WriteLine("After your attack " & currentMonsterName(n) & " manages to land two hits dealing double damage!")
                             Console.WriteLine(currentMonsterName(n) & " deals " & currentMonsterDamage(n) * 2 & "!")
                             Health = Health - (currentMonsterDamage(n) * 2)
@@ -679,7 +678,7 @@ Module Module1
         Console.WriteLine("Wait, I think there is a strong monster ahead")
         Console.WriteLine("It looks like " & currentMonsterName(n) & ", this one has caused lots of trouble in the past for the Dungeon Clearers")
         Console.WriteLine("It might be best to avoid this, although, taking it out would help the Dungeon Clearers out as well")
-        Console.WriteLine("Choose quickly, " & (currentMonsterName(n)) & " is approaching fast")
+        Console.WriteLine("Choose quickly, " & currentMonsterName(n) & " is approaching fast")
         Threading.Thread.Sleep(3000)
         Console.WriteLine("1. Attack " & currentMonsterName(n) & " and help out the Dungeon Clearers in the long run")
         Console.WriteLine("2. Hide and hope the monster wanders past you (STE) ")
