@@ -46,7 +46,7 @@ Module Module1
     Dim GenSwordStrength As Integer = 16
     Dim newSwordDamage As Integer
     Dim healthTest As Boolean = False
-    Dim t As Boolean
+    Dim inputAccepted As Boolean
     Dim MidGame As Boolean
     Sub Main()
         'Random Bits - Needed to be up top so that it loads with the right stats and previous data
@@ -86,7 +86,7 @@ Module Module1
         dexterityStat = 0
         Health = 100
         currentDamage = 0
-        t = False
+        inputAccepted = False
         If Not (System.IO.Directory.Exists(System.IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.MyDocuments, "_ProjectFiles"))) Then
             System.IO.Directory.CreateDirectory(System.IO.Path.Combine(My.Computer.FileSystem.SpecialDirectories.MyDocuments, "_ProjectFiles"))
         End If
@@ -104,7 +104,7 @@ Module Module1
         StartUp()
     End Sub
     Sub StartUp()
-        t = False
+        inputAccepted = False
         Try
             Console.WriteLine("Would you like to: ")
             Console.WriteLine("1. Load")
@@ -147,7 +147,7 @@ Module Module1
         End Try
     End Sub
     Function StatSetUp()
-        t = False
+        inputAccepted = False
         ' Runs until every point is spent. An entry outside 1 to 5 is ignored and costs nothing.
         While statPoints > 0
             Try
@@ -218,7 +218,7 @@ Module Module1
         Return True
     End Function
     Function Loading()
-        t = False
+        inputAccepted = False
         Dim test As Boolean = False
         Dim saveCodeCounter As Integer = 0
         objReader = My.Computer.FileSystem.OpenTextFileReader(objectFile)
@@ -316,7 +316,7 @@ Module Module1
         Return True
     End Function
     Function FileSaving()
-        t = False
+        inputAccepted = False
         If loader = 1 Then
             ' Both are closed first because an open handle on the file would block WriteAllText.
             ' Closing one that is already closed does nothing.
@@ -376,7 +376,7 @@ Module Module1
         Return True
     End Function
     Function HealthAndUpgradeGen()
-        t = False
+        inputAccepted = False
         ' Rolls are 1 to 99, so 30 of 99 rolls regenerate.
         If Gen.Next(1, 100) >= 70 Then
             ' No message when Health is already at 100 + (healthStat * 2), but it is still set below.
@@ -416,7 +416,7 @@ Module Module1
         Return True
     End Function
     Function FightScene()
-        t = False
+        inputAccepted = False
         If currentDamage = 0 Then
             currentDamage = (strengthStat * 2) + 15
             FileSaving()
@@ -528,9 +528,9 @@ Module Module1
         Return True
     End Function
     Sub Opening()
-        ' t is shared by every prompt loop and is left True by whichever one last accepted input.
-        ' Each routine clears it on entry so its own loop runs.
-        t = False
+        ' inputAccepted is shared by every prompt loop and is left True by whichever one last
+        ' accepted input. Each routine clears it on entry so its own loop runs.
+        inputAccepted = False
         Console.WriteLine("Hello, are you okay?")
         Console.WriteLine("We heard you fall in a hole and we have no idea how you managed that...")
         Console.WriteLine("If you fell into the right part of the Underground, you should be able to make your way out quickly")
@@ -545,11 +545,12 @@ Module Module1
         Console.WriteLine("The choice is yours")
         ' Moves n from -1 (set in Main, or by Loading at marker 0) to index 0, the first monster.
         n = n + 1
-        While t = False
+        While inputAccepted = False
             Try
                 choice = Console.ReadLine()
-                ' A non-number throws before this line, so t stays False and the prompt repeats.
-                t = True
+                ' A non-number throws before this line, so inputAccepted stays False and the prompt
+                ' repeats.
+                inputAccepted = True
                 Threading.Thread.Sleep(1000)
                 Console.WriteLine("The monster draws close...")
                 If choice = 1 Then
@@ -597,7 +598,7 @@ Module Module1
                     DiedRQ()
                 Else
                     Console.WriteLine("Sorry, that entry is invalid, please try again")
-                    t = False
+                    inputAccepted = False
                     Threading.Thread.Sleep(2000)
                 End If
             Catch
@@ -607,7 +608,7 @@ Module Module1
         End While
     End Sub
     Sub MainPartTwo()
-        t = False
+        inputAccepted = False
         Console.WriteLine("Now that you're past THAT...")
         Console.WriteLine("We should probably move closer to the exit...")
         Console.WriteLine("We are still a long way from the exit, let's hope we don't run into anything other trouble")
@@ -618,10 +619,10 @@ Module Module1
         Console.WriteLine("2. Let yourself die?")
         Console.WriteLine("3. Attempt to walk past it?")
         Console.WriteLine("4. Fight it head on?")
-        While t = False
+        While inputAccepted = False
             Try
                 choice = Console.ReadLine()
-                t = True
+                inputAccepted = True
                 ' n is raised only after the read succeeds, so a non-number that throws doesn't
                 ' move it.
                 n = n + 1
@@ -655,7 +656,7 @@ Module Module1
                     FightScene()
                 Else
                     Console.WriteLine("Sorry, that entry is invalid, please try again")
-                    t = False
+                    inputAccepted = False
                     ' This number was not a choice, so n goes back to this part's monster.
                     n = n - 1
                     Threading.Thread.Sleep(2000)
@@ -667,7 +668,7 @@ Module Module1
         End While
     End Sub
     Sub MainPartThree()
-        t = False
+        inputAccepted = False
         ' Raising n before the text makes the monster named here the one fought. Loaded at marker
         ' 2, n becomes 2.
         n = n + 1
@@ -684,10 +685,10 @@ Module Module1
         Console.WriteLine("2. Hide and hope the monster wanders past you (STE) ")
         Console.WriteLine("3. Scream for help from the 'Dungeon Clearers'")
         Console.WriteLine("4. Look for another way around (AGI) ")
-        While t = False
+        While inputAccepted = False
             Try
                 choice = Console.ReadLine()
-                t = True
+                inputAccepted = True
                 If choice = 1 Then
                     Console.Clear()
                     FightScene()
@@ -742,7 +743,7 @@ Module Module1
                     End If
                 Else
                     Console.WriteLine("Sorry, that entry is invalid, please try again")
-                    t = False
+                    inputAccepted = False
                     Threading.Thread.Sleep(2000)
                 End If
             Catch
@@ -752,7 +753,7 @@ Module Module1
         End While
     End Sub
     Sub MainPartFour()
-        t = False
+        inputAccepted = False
         n = n + 1
         Console.WriteLine("Good work on getting through that, I hope that wasn't too much trouble for you...")
         Threading.Thread.Sleep(3000)
@@ -764,7 +765,7 @@ Module Module1
         Console.WriteLine("2. Fight it")
         Console.WriteLine("3. Sneak past it (STE) ")
         Console.WriteLine("4. Sprint past it (AGI) ")
-        While t = False
+        While inputAccepted = False
             Try
                 choice = Console.ReadLine()
                 Threading.Thread.Sleep(1000)
@@ -831,7 +832,7 @@ Module Module1
         End While
     End Sub
     Sub MainPartFive()
-        t = False
+        inputAccepted = False
         n = n + 1
         Console.WriteLine("Damn, the next monster just blocked off your exit - it has broken the supporting walls of the doorway, and the roof fell in on itself")
         Console.WriteLine("Anyway, we need to get to the exit, there should still be a way out")
@@ -843,7 +844,7 @@ Module Module1
         Console.WriteLine("2. Fight it")
         Console.WriteLine("3. Fight it")
         Console.WriteLine("4. or Fight it")
-        While t = False
+        While inputAccepted = False
             Try
                 choice = Console.ReadLine()
                 Threading.Thread.Sleep(1000)
@@ -885,7 +886,7 @@ Module Module1
         End While
     End Sub
     Sub MainPartSix()
-        t = False
+        inputAccepted = False
         n = n + 1
         Console.WriteLine("Now that you've got around that monster and through to the other, luckily, still standing door")
         Console.WriteLine("You were SO CLOSE to getting out")
@@ -910,7 +911,7 @@ Module Module1
         Console.WriteLine("2. Sneak past it (STE)")
         Console.WriteLine("3. Assassinate it (STE + AGI)")
         Console.WriteLine("4. Call for help")
-        While t = False
+        While inputAccepted = False
             Try
                 choice = Console.ReadLine()
                 If choice = 1 Then
@@ -980,7 +981,7 @@ Module Module1
         End While
     End Sub
     Sub MainPartSeven()
-        t = False
+        inputAccepted = False
         n = n + 1
         Console.WriteLine("That one was quite difficult to get past")
         Console.WriteLine("You did well getting through them")
@@ -998,7 +999,7 @@ Module Module1
         Console.WriteLine("Guess I left you with no choice but to fight it or scream for help")
         Console.WriteLine("1. Fight it")
         Console.WriteLine("2. Scream for help")
-        While t = False
+        While inputAccepted = False
             Try
                 choice = Console.ReadLine()
                 If choice = 1 Then
@@ -1022,7 +1023,7 @@ Module Module1
         End While
     End Sub
     Sub MainPartEight()
-        t = False
+        inputAccepted = False
         n = n + 1
         Console.WriteLine("Good job fighting off that monster, but sadly there is another right around the corner")
         Console.WriteLine("It came because it heard you fight the pervious one")
@@ -1031,7 +1032,7 @@ Module Module1
         Console.WriteLine("2. Fight it")
         Console.WriteLine("3. Break a wall and go around it (STR)")
         Console.WriteLine("4. Quickly kill it off (DEX)")
-        While t = False
+        While inputAccepted = False
             Try
                 choice = Console.ReadLine()
                 If choice = 1 Then
@@ -1093,7 +1094,7 @@ Module Module1
         End While
     End Sub
     Sub MainPartNine()
-        t = False
+        inputAccepted = False
         n = n + 1
         Console.WriteLine("We are getting very close to the end...")
         Console.WriteLine("This must be the ninth monster (that is up ahead)")
@@ -1105,10 +1106,10 @@ Module Module1
         Console.WriteLine("2. Give up")
         Console.WriteLine("3. Run past it (AGI)")
         Console.WriteLine("4. Sneak under it (STE)")
-        While t = False
+        While inputAccepted = False
             Try
                 choice = Console.ReadLine()
-                t = True
+                inputAccepted = True
                 If choice = 1 Then
                     Console.Clear()
                     FightScene()
@@ -1157,7 +1158,7 @@ Module Module1
                     End If
                 Else
                     Console.WriteLine("Sorry, that entry is invalid, please try again")
-                    t = False
+                    inputAccepted = False
                     Threading.Thread.Sleep(2000)
                 End If
             Catch
@@ -1167,7 +1168,7 @@ Module Module1
         End While
     End Sub
     Sub BossEnd()
-        t = False
+        inputAccepted = False
         ' From BossEnd's marker n reaches 9, the last monster entry.
         n = n + 1
         Console.WriteLine("It seems like we are on to the Boss...")
@@ -1194,10 +1195,10 @@ Module Module1
         Console.WriteLine("I leave you with 2 choices:")
         Console.WriteLine("1. Fight it")
         Console.WriteLine("2. Scream, and see if anyone outside hears you (luckily this isn't Space)")
-        While t = False
+        While inputAccepted = False
             Try
                 choice = Console.ReadLine()
-                t = True
+                inputAccepted = True
                 If choice = 1 Then
                     Console.WriteLine("I wish you luck...")
                     Threading.Thread.Sleep(2500)
@@ -1224,7 +1225,7 @@ Module Module1
                     End If
                 Else
                     Console.WriteLine("Sorry, that entry is invalid, please try again")
-                    t = False
+                    inputAccepted = False
                     Threading.Thread.Sleep(2000)
                 End If
             Catch
@@ -1234,7 +1235,7 @@ Module Module1
         End While
     End Sub
     Sub EndGame()
-        t = False
+        inputAccepted = False
         n = n + 1
         Console.WriteLine("Well done...")
         Threading.Thread.Sleep(1500)
@@ -1282,15 +1283,15 @@ Module Module1
         stealthStat = System.IO.File.ReadAllLines(objectFile)(5)
         Console.WriteLine("Stealth: " & stealthStat)
         Threading.Thread.Sleep(10000)
-        While t = False
+        While inputAccepted = False
             Try
                 Console.WriteLine("Would you like to: ")
                 Console.WriteLine("1. Restart the program")
                 Console.WriteLine("2. Quit")
                 choice = Console.ReadLine()
-                ' t becomes True only once a number is read. The If below sets it back to False
-                ' for anything but 1 or 2.
-                t = True
+                ' inputAccepted becomes True only once a number is read. The If below sets it back
+                ' to False for anything but 1 or 2.
+                inputAccepted = True
             Catch
                 Console.WriteLine("Sorry, that entry is invalid, please try again")
                 Threading.Thread.Sleep(2000)
@@ -1307,7 +1308,7 @@ Module Module1
                 Threading.Thread.Sleep(3000)
                 End
             Else
-                t = False
+                inputAccepted = False
                 Console.WriteLine("Sorry, that entry is invalid, please try again")
                 Threading.Thread.Sleep(2000)
                 Console.Clear()
@@ -1315,7 +1316,7 @@ Module Module1
         End While
     End Sub
     Function DiedRQ()
-        t = False
+        inputAccepted = False
         ' Steps n back one because the part restarted below adds one again on entry, so the same
         ' monster is met. In MainPartFour n goes from 3 to 2 and back to 3.
         n = n - 1
