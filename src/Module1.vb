@@ -28,7 +28,7 @@ Module Module1
     Dim Gen As New Random()
     Dim loader As Integer
     Dim saveCode(10) As String
-    Dim errorHandle As Boolean = False
+    Dim markerFound As Boolean = False
     Dim currentMonsterHealth() As Integer
     Dim currentMonsterDexterity() As Integer
     Dim currentMonsterDamage() As Integer
@@ -219,16 +219,16 @@ Module Module1
     End Function
     Function Loading()
         inputAccepted = False
-        Dim test As Boolean = False
+        Dim healthRead As Boolean = False
         Dim saveCodeCounter As Integer = 0
         objReader = My.Computer.FileSystem.OpenTextFileReader(objectFile)
         objReader.Close()
-        While errorHandle = False
+        While markerFound = False
             Try
                 Do Until saveCode(saveCodeCounter) = System.IO.File.ReadAllLines(objectFile)(0)
                     saveCodeCounter = saveCodeCounter + 1
                 Loop
-                errorHandle = True
+                markerFound = True
             Catch testFailure As IndexOutOfRangeException
                 Console.WriteLine("NO SAVE DATA")
                 Threading.Thread.Sleep(1000)
@@ -244,7 +244,7 @@ Module Module1
         ' part.
         n = saveCodeCounter - 1
         ' Reset so the next call to Loading searches again instead of skipping the loop.
-        errorHandle = False
+        markerFound = False
         ' Stats stay as text here. A line that isn't a number fails only where arithmetic or a
         ' comparison first uses it, not at this read.
         agilityStat = System.IO.File.ReadAllLines(objectFile)(1)
@@ -257,10 +257,10 @@ Module Module1
         Console.WriteLine("Health: " & healthStat)
         stealthStat = System.IO.File.ReadAllLines(objectFile)(5)
         Console.WriteLine("Stealth: " & stealthStat)
-        While test = False
+        While healthRead = False
             Try
                 Health = System.IO.File.ReadAllLines(objectFile)(6)
-                test = True
+                healthRead = True
             Catch
                 If Health = 0 Then
                     Health = (100 + (healthStat * 2))
@@ -280,7 +280,7 @@ Module Module1
                 Else
                     Console.WriteLine("Actual Health: " & Health)
                 End If
-                test = True
+                healthRead = True
             End Try
             Console.WriteLine("Actual Health: " & Health)
             currentDamage = System.IO.File.ReadAllLines(objectFile)(7)
