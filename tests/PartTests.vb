@@ -20,11 +20,12 @@ Public Class PartTests
         Assert.Contains("Now that you're past THAT...", run.Output)
     End Sub
 
-    ' Moyra hits twice after each attack, so Health 10 dies in one round. The word typed at the
-    ' death prompt, or a number that is no choice, must not change the monster met after the restart.
+    ' With AGI 25 every roll beats Moyra's dodge rate of 45, so she hits twice after each attack
+    ' and Health 10 dies in one round. The word typed at the death prompt, or a number that is no
+    ' choice, must not change the monster met after the restart.
     <Fact>
     Public Sub DeathRestartsThePartFromTheSave()
-        Dim run As New GameRun({"MainPartTwo.AcDefsF", "20", "0", "0", "0", "0", "10", "1"}, "1", "4", "1", "x", "3", "1", "4", "1", "2")
+        Dim run As New GameRun({"MainPartTwo.AcDefsF", "25", "0", "0", "0", "0", "10", "1"}, "1", "4", "1", "x", "3", "1", "4", "1", "2")
         Assert.True(run.Exited)
         Assert.Equal(2, run.LinesEqual("Invalid Input"))
         Assert.Equal(2, run.LinesEqual("You are fighting: Moyra - Moyra deals 15 attack damage"))
@@ -43,13 +44,14 @@ Public Class PartTests
         Assert.DoesNotContain("Sorry, that entry is invalid", run.Output)
     End Sub
 
+    ' AGI 25 makes the fight with Moyra end in death on the first attack, as above.
     <Theory>
     <InlineData("bAlphaATest", "5,4,2", "You let yourself die")>
     <InlineData("MainPartTwo.AcDefsF", "7,4,1,2", "You are fighting: Moyra - Moyra deals 15 attack damage")>
     <InlineData("MainPartThree.WdXXfgaH", "9,3,2", "No help came and Guo heard you and killed you")>
     <InlineData("MainPartNine.End.AGragHAS", "5,2,2", "The monster notices you and kills you")>
     Public Sub ANumberThatIsNoChoiceAsksAgain(marker As String, typed As String, expected As String)
-        Dim run As New GameRun({marker, "20", "0", "0", "0", "0", "10", "1"}, {"1"}.Concat(typed.Split(","c)).ToArray())
+        Dim run As New GameRun({marker, "25", "0", "0", "0", "0", "10", "1"}, {"1"}.Concat(typed.Split(","c)).ToArray())
         Assert.True(run.Exited)
         Assert.Equal(1, run.LinesEqual("Sorry, that entry is invalid, please try again"))
         Assert.Equal(1, run.LinesEqual(expected))
